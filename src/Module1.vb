@@ -17,7 +17,7 @@ Module Module1
         swftomp4.OutputHeight = 480
         swftomp4.RunAndWait()
         ' Release com pointer
-        Marshal.ReleaseComObject(swftomp4)
+        If Marshal.IsComObject(swftomp4) Then Marshal.ReleaseComObject(swftomp4)
         ' Cleared so nothing calls the released COM object again.
         swftomp4 = Nothing
         ' Open resulting video file in default associated application
