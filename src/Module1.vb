@@ -2,24 +2,24 @@ Imports BytescoutSWFToVideo
 Imports System.Runtime.InteropServices
 Module Module1
     Sub Main()
-        Dim swftomp4 As SWFToVideo = New SWFToVideoClass()
+        Dim swfToAvi As SWFToVideo = New SWFToVideoClass()
 
-        swftomp4.RegistrationName = "demo"
-        swftomp4.RegistrationKey = "demo"
+        swfToAvi.RegistrationName = "demo"
+        swfToAvi.RegistrationKey = "demo"
 
-        swftomp4.InputSWFFileName = "HelloWorld.swf"
+        swfToAvi.InputSWFFileName = "HelloWorld.swf"
         ' Set output file name
-        swftomp4.OutputVideoFileName = "result.avi"
+        swfToAvi.OutputVideoFileName = "result.avi"
         ' Ends conversion after 5000 ms, limiting the video to about five seconds.
-        swftomp4.ConversionTimeOut = 5000
+        swfToAvi.ConversionTimeOut = 5000
 
-        swftomp4.OutputWidth = 640
-        swftomp4.OutputHeight = 480
-        swftomp4.RunAndWait()
+        swfToAvi.OutputWidth = 640
+        swfToAvi.OutputHeight = 480
+        swfToAvi.RunAndWait()
         ' Release com pointer
-        If Marshal.IsComObject(swftomp4) Then Marshal.ReleaseComObject(swftomp4)
+        If Marshal.IsComObject(swfToAvi) Then Marshal.ReleaseComObject(swfToAvi)
         ' Cleared so nothing calls the released COM object again.
-        swftomp4 = Nothing
+        swfToAvi = Nothing
         ' Open resulting video file in default associated application
         System.Diagnostics.Process.Start("result.avi")
 
